@@ -442,8 +442,60 @@ errL:
         Dim intT2 As Integer
         Dim intIndex01 As Integer
         Dim strSearchTitle As String
+        Dim strIndex As String
+        Dim strUrl As String
+        Dim strNew As String
+        Dim strSuffix As String
+        If intIndexOf_IEz < 0 Or intIndexOf_IEz > gintLastIndexOf_IEz Then ' 指定的Ie Z Index 不存在
+            Exit Sub
+        End If
+        If Not gtypIEz(intIndexOf_IEz).bolEnabled Then
+            Exit Sub
+        End If
+        strIEURL = ""
+        strTitle = ""
+        ' This function returns False on success.
+        If gfGetIEzHtmlUrlAndTitle(intIndexOf_IEz, strIEURL, strTitle) Then
+            Exit Sub
+        End If
+        ' Rules are read from the file each time, in list order, and the first one that applies
+        ' stops the loop. Codes and S...E markers as in frmReplaceTabTitle_Load.
+        For intIndex01 = 1 To Val(ReadIniFile(RTT_CNF_FILE, "Management", "Count"))
+            strIndex = Format(intIndex01, "0")
+            strUrl = ReadIniFile(RTT_CNF_FILE, "Replace", "URL" & strIndex)
+            strSearchTitle = gfPullOutBothEnds(ReadIniFile(RTT_CNF_FILE, "Replace", "OLD" & strIndex))
+            strNew = gfPullOutBothEnds(ReadIniFile(RTT_CNF_FILE, "Replace", "NEW" & strIndex))
+            strSuffix = gfPullOutBothEnds(ReadIniFile(RTT_CNF_FILE, "Replace", "SUFFIX" & strIndex))
+            ' The URL matches as in gsRefreshUpdatedTab: intT2 >= 0 for a match.
+            Select Case ReadIniFile(RTT_CNF_FILE, "Replace", "MATCH" & strIndex)
+                Case "1" ' W
+                    intT2 = IIf(Trim(strIEURL) = Trim(strUrl), 0, -1)
+                Case "3" ' S
+                    intT2 = strIEURL.IndexOf(strUrl, 0)
+                Case Else ' P
+                    intT2 = strIEURL.IndexOf(strUrl, 0)
+                    If intT2 > 0 Then
+                        intT2 = -1
+                    End If
+            End Select
+            If intT2 >= 0 Then
+                ' Setting the title raises TitleChange, which comes back here: a title that this
+                ' rule has renamed already is left as it is.
+                If strSuffix <> "" And Right(strTitle, Len(strSuffix)) = strSuffix Then
+                    Exit Sub
+                End If
+                If InStr(strNew, strSearchTitle, CompareMethod.Binary) > 0 And InStr(strTitle, strNew, CompareMethod.Binary) > 0 Then
+                    Exit Sub
+                End If
+                If InStr(strTitle, strSearchTitle, CompareMethod.Binary) > 0 Then
+                    gtypIEz(intIndexOf_IEz).ie.Document.title = Replace(strTitle, strSearchTitle, strNew, 1, -1, CompareMethod.Binary) & strSuffix
+                    Exit Sub
+                End If
+            End If
+        Next
         Exit Sub
 errL:
+        Console.WriteLine("gsIeTabTitleChange():: " & Err.Description)
     End Sub
 
     ' Send Ie Refresh if the ie Tab is in gtypRefreshUpdatedTab.

@@ -115,7 +115,10 @@ Namespace SHDocVw
                 Return ie.Title
             End Get
             Set(ByVal value As String)
-                ie.SetTitle(value)
+                ' The same title again is no change, and raises nothing.
+                If value <> ie.Title Then
+                    ie.SetTitle(value)
+                End If
             End Set
         End Property
     End Class
