@@ -480,11 +480,12 @@ errL:
             End Select
             If intT2 >= 0 Then
                 ' Setting the title raises TitleChange, which comes back here: a title that this
-                ' rule has renamed already is left as it is.
+                ' rule has renamed already (it ends with the suffix, or, without one, it holds a
+                ' replacement that holds the find text) is left as it is.
                 If strSuffix <> "" And Right(strTitle, Len(strSuffix)) = strSuffix Then
                     Exit Sub
                 End If
-                If InStr(strNew, strSearchTitle, CompareMethod.Binary) > 0 And InStr(strTitle, strNew, CompareMethod.Binary) > 0 Then
+                If strSuffix = "" And InStr(strNew, strSearchTitle, CompareMethod.Binary) > 0 And InStr(strTitle, strNew, CompareMethod.Binary) > 0 Then
                     Exit Sub
                 End If
                 If InStr(strTitle, strSearchTitle, CompareMethod.Binary) > 0 Then

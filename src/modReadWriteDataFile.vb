@@ -13,9 +13,11 @@ Module modReadWriteDataFile
         lSize As Integer, ByVal lpFileName As String) As Integer
 
 
+    ' Key and value go in as plain strings, so that Nothing reaches the call as NULL (Mono's copy
+    ' back of a Declare's strings can't take Nothing).
     Declare Function WritePrivateProfileString Lib "kernel32" Alias _
         "WritePrivateProfileStringA" (ByVal lpApplicationName As String, _
-        ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) _
+        <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpKeyName As String, <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpString As String, ByVal lpFileName As String) _
         As Integer
 
 

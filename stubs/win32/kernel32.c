@@ -14,7 +14,7 @@
 /* The program's path with '\' taken as the separator; the caller frees it. */
 static char *unix_path(const char *path)
 {
-    char *p = strdup(path), *c;
+    char *p = strdup(path ? path : ""), *c;
     for (c = p; *c; c++)
         if (*c == '\\')
             *c = '/';

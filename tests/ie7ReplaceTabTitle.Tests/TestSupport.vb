@@ -17,6 +17,7 @@ Module TestSupport
         Environment.SetEnvironmentVariable("IE_TABS", TabsFile)
         Dim closed As Object = CreateObject("Shell.Application").Windows
         gsInitIe7Object()
+        RTT_CNF_FILE = CnfFile()
     End Sub
 
     Friend Function CnfDir() As String
