@@ -88,6 +88,8 @@ Public Class frmReplaceTabTitle
         ' area, matching the workspace coordinates of rcNormalPosition.
         If Trim(strRtnValues) <> "" Then
 
+            ' The saved place stands; Mono would centre the form again after Load.
+            Me.StartPosition = FormStartPosition.Manual
             Me.Top = System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Top + Val(strRtnValues)
 
             strRtnValues = ReadIniFile(RTT_INI_FILE, _

@@ -21,4 +21,13 @@ Public Class StartTests
             Assert.Equal("B", Title(0))
         End Using
     End Sub
+
+    <Fact>
+    Sub Load_ListsRulesWithMatchCodesMappedAndMarkersOff()
+        Fresh()
+        WriteRules("http://w|1| a |b|", "s|3|c| d | e", "http://p|2|f||", "http://x|9|g|h|")
+        Using f As frmReplaceTabTitle = Open()
+            Assert.Equal({"http://w|W| a |b|", "s|S|c| d | e", "http://p|P|f||", "http://x|P|g|h|"}, Rows(f))
+        End Using
+    End Sub
 End Class
