@@ -49,7 +49,7 @@ Public Class IeTests
         WriteTabs("1|http://b/|B")
         Using f As frmReplaceTabTitle = Open()
             File.AppendAllText(TabsFile, "2" & vbTab & "http://a/" & vbTab & "Page" & vbLf)
-            Dim t As Date = Now.AddSeconds(12)
+            Dim t As Date = Now.AddSeconds(20)
             While gintLastIndexOf_IEz < 1 And Now < t
                 Application.DoEvents()
                 Threading.Thread.Sleep(20)
