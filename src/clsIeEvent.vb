@@ -21,6 +21,8 @@ Public Class clsIeEvent
     ''' Cancel is never set here, so every navigation goes ahead.
     ''' </summary>
     Private Sub IE_BeforeNavigate2(ByVal pDisp As Object, ByRef URL As Object, ByRef Flags As Object, ByRef TargetFrameName As Object, ByRef PostData As Object, ByRef Headers As Object, ByRef Cancel As Boolean) Handles IE.BeforeNavigate2
+        ' Before the first page, or for a page that is not HTML, there is no title to log.
+        On Error Resume Next
         Console.WriteLine("IE_BeforeNavigate2::title=" & IE.Document.title)
         'pDisp:=The Dispatch object of the frameset site or the frame site that receives this event. (Each embedded WebBrowser control has its own IDispatch object.) For example, if the current document contains three frames, BeforeNavigate2 can be fired four times — once for the FRAMESET site and once for each of the three FRAME sites. Avoid using InternetExplorer.Application for the IDispatch object. Instead, always use the IDispatch object provided by the pDisp parameter. This ensures that you get events only from the desired WebBrowser control. Comparing pDisp to the InternetExplorer's Application is an easy way to test whether the NavigateComplete event concerns the top-level WebBrowser control.
         'URL=The URL to which the WebBrowser control is navigating
@@ -41,6 +43,7 @@ Public Class clsIeEvent
     End Sub
 
     Private Sub IE_DownloadComplete() Handles IE.DownloadComplete
+        On Error Resume Next
         Console.WriteLine("IE_DownloadComplete(), title=" & IE.Document.title)
     End Sub
 
@@ -111,7 +114,7 @@ Public Class clsIeEvent
         'nPage	= An undefined value. 
         '        In Internet Explorer 4.0 and higher, Internet Explorer 3.0x or a host application animates the logo and reports progress to the status area of the window. Applications and host programs can override the status area, and restore it by handling this event. Note that DWebBrowserEvents2::ProgressChange provides superior information to this event.
         'fDone	= This value is always VARIANT_FALSE.
-        Console.WriteLine("IE_UpdatePageStatus::pDisp=" & pDisp.ToString & ", nPage=" & nPage.ToString)
+        Console.WriteLine("IE_UpdatePageStatus::pDisp=" & Convert.ToString(pDisp) & ", nPage=" & Convert.ToString(nPage))
     End Sub
 
     ''' <summary>

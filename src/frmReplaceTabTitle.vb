@@ -580,7 +580,7 @@ Err_btnDown_Click:
         End If
 
         strWork1 = "Are you sure you want to remove all ?"
-        intWork2 = MsgBox(strWork1, VB.MsgBoxStyle.Critical Or VB.MsgBoxStyle.YesNo Or _
+        intWork2 = MsgBox(strWork1, VB.MsgBoxStyle.YesNo Or _
                     VB.MsgBoxStyle.Question, "Confirm")
         If intWork2 = VB.MsgBoxResult.No Then
             Exit Sub
@@ -730,7 +730,7 @@ Err_psAllocateArray:
     End Sub
     ''' <summary>
     ''' Writes all rows to a temp file, then moves it over RTT_CNF_FILE. Any error jumps past the
-    ''' move, leaving the config as it was.
+    ''' move, leaving the config as it was, is shown, and goes on to the caller.
     ''' </summary>
     Private Sub psSaveData()
         On Error GoTo err_psSaveData
@@ -817,8 +817,10 @@ Err_psAllocateArray:
                     RTT_CNF_FILE, True)
         End If
 
+        Exit Sub
 Err_psSaveData:
-
+        MsgBox("psSaveData(): " & Err.Description, MsgBoxStyle.OkOnly, "system error")
+        Err.Raise(Err.Number, , Err.Description)
     End Sub
 
     Private Sub btnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApply.Click

@@ -552,8 +552,10 @@ errL:
             End If
         Next
         Exit Sub
-' An error here stops refreshing the remaining tabs without any message.
+' An error on one tab is logged, and the remaining tabs are still refreshed.
 errL:
+        Console.WriteLine("gsRefreshUpdatedTab():: " & Err.Description)
+        Resume Next
     End Sub
 
     Public Function gfGetIEzHtmlUrlAndTitle(intIEzIndex As Integer, ByRef strUrl As String, ByRef strtitle As String) As Boolean

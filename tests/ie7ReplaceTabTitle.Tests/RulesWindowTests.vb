@@ -143,6 +143,19 @@ Public Class RulesWindowTests
             Assert.Equal(strClose = "OK", File.ReadAllText(CnfFile()) <> saved)
         Next
         Assert.Equal("0", ReadIniFile(RTT_CNF_FILE, "Management", "Count"))
+        ' A save that fails is shown, and OK then leaves the window open.
+        Dim g As frmReplaceTabTitle = Open()
+        File.Delete(CnfFile())
+        Directory.CreateDirectory(CnfFile())
+        Dim strShown As String = Nothing
+        Answer(Sub(d)
+                   strShown = d.Text
+                   d.Close()
+               End Sub)
+        g.btnOK.PerformClick()
+        Assert.Equal("system error", strShown)
+        Assert.False(g.IsDisposed)
+        g.Close()
     End Sub
 
     <Fact>
