@@ -189,7 +189,7 @@ errL:
         If GetWindowText(hWnd, strTitle, 4096) = 0 Then
             Return 1 ' Continue with next window.
         End If
-        strWindowTittle = StripTerminator(strTitle.ToString)
+        strWindowTittle = StripTerminator(strTitle)
         ' The title must end with this suffix. For "Home - Windows Internet Explorer", InStr gives
         ' 6, and 6 + 27 - 1 = 32 = Len, so the stripped title is "Home ". If the suffix also
         ' appears earlier in the title, InStr finds that first and the window is skipped.
@@ -204,7 +204,7 @@ errL:
                         ' Only frames already in gtypIEz qualify, so gsSetIEObjTbl must have run
                         ' first. The first match wins.
                         If gtypIEz(intIndex1).bolEnabled And CType(gtypIEz(intIndex1).intMainIeHWND, System.IntPtr) = hWnd Then
-                            pintIeTopHwnd = CType(hWnd, System.IntPtr)
+                            pintIeTopHwnd = hWnd
                             pstrIeTopWindowTittle = strWindowTittle
                             Exit For
                         End If
@@ -214,7 +214,7 @@ errL:
             gintLastIndexOf_IEWBE = gintLastIndexOf_IEWBE + 1
             ReDim Preserve gtypIEWindowsByEnum(gintLastIndexOf_IEWBE)
             With gtypIEWindowsByEnum(gintLastIndexOf_IEWBE)
-                .intHWND = CType(hWnd, System.IntPtr)
+                .intHWND = hWnd
                 .strWindowTittle = RTrim(strWindowTittle)
             End With
         End If
@@ -230,7 +230,7 @@ errL:
         If GetWindowText(hWnd, strTitle, 4096) = 0 Then
             Return 1
         End If
-        strWindowTittle = StripTerminator(strTitle.ToString)
+        strWindowTittle = StripTerminator(strTitle)
         strGivenExtender = "- Windows Internet Explorer"
         intT1 = InStr(1, strWindowTittle, strGivenExtender, CompareMethod.Binary)
         If intT1 > 0 And intT1 + Len(strGivenExtender) - 1 = Len(strWindowTittle) Then
@@ -238,7 +238,7 @@ errL:
             ' with the suffix is counted.
             If IsWindowVisible(hWnd) <> 0 And IsWindowEnabled(hWnd) <> 0 Then
                 If pintTopIeCurrentTabHwnd = 0 Then
-                    pintTopIeCurrentTabHwnd = CType(hWnd, System.IntPtr)
+                    pintTopIeCurrentTabHwnd = hWnd
                     pstrTopIeCurrentTabWindowTittle = Mid(strWindowTittle, 1, intT1 - 1)
                 End If
             End If
@@ -279,9 +279,9 @@ errL:
         Dim intTopIeHWND As Integer = gfGetTopIeHwnd()
         Dim intRestoreCnt As Integer
         Dim intT2 As Integer
-        Dim sintOven03Lt() As Integer
+        Dim sintTopIeTabs() As Integer
         Dim sintIndexOfNewOpened As Integer
-        Dim sintLastRestoredIndex As Integer
+        Dim sintLastIndexOfTopIeTabs As Integer
         Dim sintIndexOfMinimized As Integer
         If intTopIeHWND = 0 Then
             Return -1
@@ -290,17 +290,17 @@ errL:
             Console.WriteLine("gfGetTopIeObjIndex() ::IsWindowEnabled(intTopIeHWND) = False")
             Return -1
         End If
-        Erase sintOven03Lt
-        sintLastRestoredIndex = -1
+        Erase sintTopIeTabs
+        sintLastIndexOfTopIeTabs = -1
         sintIndexOfNewOpened = -1
         sintIndexOfMinimized = -1
         intRestoreCnt = 0
         For intIndex02 = 0 To gintLastIndexOf_IEz
             If gtypIEz(intIndex02).bolEnabled And gtypIEz(intIndex02).intMainIeHWND = intTopIeHWND Then
                 Console.WriteLine("gfGetTopIeObjIndex() ::index= " & Format$(intIndex02, "0") & ", WindowStateFlags=" & Format$(gtypIEz(intIndex02).dwWindowStateFlags, "0"))
-                sintLastRestoredIndex = sintLastRestoredIndex + 1
-                ReDim Preserve sintOven03Lt(sintLastRestoredIndex)
-                sintOven03Lt(sintLastRestoredIndex) = intIndex02
+                sintLastIndexOfTopIeTabs = sintLastIndexOfTopIeTabs + 1
+                ReDim Preserve sintTopIeTabs(sintLastIndexOfTopIeTabs)
+                sintTopIeTabs(sintLastIndexOfTopIeTabs) = intIndex02
                 ' A tab whose flags equal 3 is taken as the shown one. The last such tab in table
                 ' order wins.
                 If gtypIEz(intIndex02).dwWindowStateFlags = 3 Then ' restored state
@@ -317,9 +317,9 @@ errL:
         End If
         ' Only one tab in the top window, so it must be the shown one. Marking it 3 lets later
         ' calls return it at once.
-        If sintLastRestoredIndex = 0 Then ' just 1 element only, we do not need to bother it
-            sintIndexOfNewOpened = sintOven03Lt(0)
-            gtypIEz(sintOven03Lt(0)).dwWindowStateFlags = 3
+        If sintLastIndexOfTopIeTabs = 0 Then ' just 1 element only, we do not need to bother it
+            sintIndexOfNewOpened = sintTopIeTabs(0)
+            gtypIEz(sintTopIeTabs(0)).dwWindowStateFlags = 3
             Return sintIndexOfNewOpened
         End If
         ' Exactly one tab has no state yet and none reports 3, so that tab is taken.
@@ -332,9 +332,9 @@ errL:
         intIndex02 = SendMessage(intTopIeHWND, WM_SYSCOMMAND, SC_RESTORE, 0)
         ' Polls 11 times with 500 ms between, about 5500 ms in all.
         For intT2 = 0 To 10 ' wait up to 11 * 500 ms
-            For intIndex02 = 0 To sintLastRestoredIndex
-                If gtypIEz(sintOven03Lt(intIndex02)).dwWindowStateFlags = 3 Then ' WindowStateFlags = 3 即表示 新一頁 IE
-                    sintIndexOfNewOpened = sintOven03Lt(intIndex02)
+            For intIndex02 = 0 To sintLastIndexOfTopIeTabs
+                If gtypIEz(sintTopIeTabs(intIndex02)).dwWindowStateFlags = 3 Then ' WindowStateFlags = 3 即表示 新一頁 IE
+                    sintIndexOfNewOpened = sintTopIeTabs(intIndex02)
                     Return sintIndexOfNewOpened
                 End If
             Next
@@ -430,7 +430,7 @@ errL:
         Dim strWindowText As String = Space(4096)
         ' A nonzero text length converts to True.
         If GetWindowText(hwnd, strWindowText, 4096) Then
-            strText = StripTerminator(strWindowText.ToString)
+            strText = StripTerminator(strWindowText)
         End If
         Return strText
     End Function
