@@ -31,7 +31,7 @@ Public Class clsIeEvent
     End Sub
 
     Private Sub IE_CommandStateChange(ByVal Command As Integer, ByVal Enable As Boolean) Handles IE.CommandStateChange
-        Console.WriteLine("IE_CommandStateChange::Enable=" & String.Format(CStr(Enable), "0"))
+        Console.WriteLine("IE_CommandStateChange::Enable=" & CStr(Enable))
     End Sub
 
     ''' <summary>
@@ -39,7 +39,7 @@ Public Class clsIeEvent
     ''' document.
     ''' </summary>
     Private Sub IE_DocumentComplete(ByVal pDisp As Object, ByRef URL As Object) Handles IE.DocumentComplete
-        Console.WriteLine("IE_DocumentComplete(), gintIndexOf_IEz=" & String.Format(CStr(gintIndexOf_IEz), "0"))
+        Console.WriteLine("IE_DocumentComplete(), gintIndexOf_IEz=" & CStr(gintIndexOf_IEz))
     End Sub
 
     Private Sub IE_DownloadComplete() Handles IE.DownloadComplete
@@ -52,7 +52,7 @@ Public Class clsIeEvent
     End Sub
 
     Private Sub IE_NavigateComplete2(ByVal pDisp As Object, ByRef URL As Object) Handles IE.NavigateComplete2
-        Console.WriteLine("IE_NavigateComplete2(), gintIndexOf_IEz=" & String.Format(CStr(gintIndexOf_IEz), "0"))
+        Console.WriteLine("IE_NavigateComplete2(), gintIndexOf_IEz=" & CStr(gintIndexOf_IEz))
     End Sub
 
     Private Sub IE_NavigateError(ByVal pDisp As Object, ByRef URL As Object, ByRef Frame As Object, ByRef StatusCode As Object, ByRef Cancel As Boolean) Handles IE.NavigateError
@@ -63,7 +63,7 @@ Public Class clsIeEvent
     ''' Cancel and ppDisp are left unchanged, so the new window opens normally.
     ''' </summary>
     Private Sub IE_NewWindow2(ByRef ppDisp As Object, ByRef Cancel As Boolean) Handles IE.NewWindow2
-        Console.WriteLine("IE_NewWindow2::gintIndexOf_IEz=" & String.Format(CStr(gintIndexOf_IEz), "0"))
+        Console.WriteLine("IE_NewWindow2::gintIndexOf_IEz=" & CStr(gintIndexOf_IEz))
         'Windows: After the event has been handled, the most recently opened window will be brought to the top. If the event is canceled, the current WebBrowser control will be brought to the top.
         '
         'By setting pDisp to the IDispatch of another WebBrowser control (either in another window or maximized in your application, your program can display the WebBrowser control in any given frame
@@ -74,12 +74,12 @@ Public Class clsIeEvent
     ''' log.
     ''' </summary>
     Private Sub IE_NewWindow3(ByRef ppDisp As Object, ByRef Cancel As Boolean, ByVal dwFlags As UInteger, ByVal bstrUrlContext As String, ByVal bstrUrl As String) Handles IE.NewWindow3
-        Console.WriteLine("IE_NewWindow3::dwFlags=" & String.Format(CStr(dwFlags), "0") & ", bstrUrlContext=" & bstrUrlContext & ", bstrUrl=" & bstrUrl)
+        Console.WriteLine("IE_NewWindow3::dwFlags=" & CStr(dwFlags) & ", bstrUrlContext=" & bstrUrlContext & ", bstrUrl=" & bstrUrl)
         'Cancel is important to a parent application, because if Cancel is returned as true, the new window is not created.
     End Sub
 
     Private Sub IE_OnQuit() Handles IE.OnQuit
-        Console.WriteLine("IE_OnQuit::gintIndexOf_IEz=" & String.Format(CStr(gintIndexOf_IEz), "0"))
+        Console.WriteLine("IE_OnQuit::gintIndexOf_IEz=" & CStr(gintIndexOf_IEz))
         ' Passes the browser object as well as the index, so the receiver gets both for the
         ' closing tab.
         gsIeTabQuit(Me.IE, gintIndexOf_IEz)
@@ -87,7 +87,7 @@ Public Class clsIeEvent
 
     Private Sub IE_OnVisible(ByVal Visible As Boolean) Handles IE.OnVisible
         'Visible=	True if the WebBrowser control is visible. False if the control is hidden.
-        Console.WriteLine("IE_OnVisible::Visible=" & String.Format(CStr(Visible), "0"))
+        Console.WriteLine("IE_OnVisible::Visible=" & CStr(Visible))
     End Sub
 
     Private Sub IE_ProgressChange(ByVal Progress As Integer, ByVal ProgressMax As Integer) Handles IE.ProgressChange
@@ -104,7 +104,7 @@ Public Class clsIeEvent
     End Sub
 
     Private Sub IE_TitleChange(ByVal Text As String) Handles IE.TitleChange
-        Console.WriteLine("**IE_TitleChange::Text=" & Text & ", gintIndexOf_IEz=" & String.Format(CStr(gintIndexOf_IEz), "0"))
+        Console.WriteLine("**IE_TitleChange::Text=" & Text & ", gintIndexOf_IEz=" & CStr(gintIndexOf_IEz))
         ' Only the index is forwarded. The new title in Text is logged but not passed on.
         gsIeTabTitleChange(gintIndexOf_IEz)
     End Sub
@@ -121,16 +121,16 @@ Public Class clsIeEvent
     ''' Cancel is left False, so the close is never blocked here.
     ''' </summary>
     Private Sub IE_WindowClosing(ByVal IsChildWindow As Boolean, ByRef Cancel As Boolean) Handles IE.WindowClosing
-        Console.WriteLine("IE_WindowClosing::IsChildWindow=" & String.Format(CStr(IsChildWindow), "0"))
+        Console.WriteLine("IE_WindowClosing::IsChildWindow=" & CStr(IsChildWindow))
     End Sub
 
     Private Sub IE_WindowStateChanged(ByVal dwWindowStateFlags As UInteger, ByVal dwValidFlagsMask As UInteger) Handles IE.WindowStateChanged
         'dwWindowStateFlags = The new value for the WebBrowser control's window state.
         'dwValidFlagsMask = A bitmask indicating which bits changed.
         Console.WriteLine("IE_WindowStateChanged::dwWindowStateFlags=" & _
-                          String.Format(CStr(dwWindowStateFlags), "0") & _
+                          CStr(dwWindowStateFlags) & _
                           ", gintIndexOf_IEz=" & _
-                          String.Format(CStr(gintIndexOf_IEz), "0"))
+                          CStr(gintIndexOf_IEz))
         ' Only the new state flags and the index are forwarded. dwValidFlagsMask is not passed on.
         gsIeTabWindowStateChanged(IE, dwWindowStateFlags, gintIndexOf_IEz)
     End Sub
