@@ -684,7 +684,7 @@ Err_psBtnEnabled:
     ''' </summary>
     Private Sub psAddtypReplaceTabTitle(ByVal intListView1_Items_Index As Integer)
 
-        On Error GoTo Err_psAllocateArray
+        On Error GoTo Err_psAddtypReplaceTabTitle
 
         If intListView1_Items_Index < 0 Then
             Exit Sub  ' invalid index
@@ -725,7 +725,7 @@ Err_psBtnEnabled:
             .strMatch = strMatch
         End With
 
-Err_psAllocateArray:
+Err_psAddtypReplaceTabTitle:
 
     End Sub
     ''' <summary>
@@ -740,14 +740,14 @@ Err_psAllocateArray:
         Dim lngRtnValues As Integer
         Dim strWork1 As String
         Dim strWork2 As String
-        Dim strIeUpdatedTab As String
+        Dim strTempFile As String
 
-        strIeUpdatedTab = RTT_TEMP_DIR & "\" & "ie7ReplaceTabTitle.tmp"
+        strTempFile = RTT_TEMP_DIR & "\" & "ie7ReplaceTabTitle.tmp"
 
 
         ' A leftover temp file is deleted first so keys from an earlier save cannot carry over.
-        If My.Computer.FileSystem.FileExists(strIeUpdatedTab) Then
-            Call My.Computer.FileSystem.DeleteFile(strIeUpdatedTab)
+        If My.Computer.FileSystem.FileExists(strTempFile) Then
+            Call My.Computer.FileSystem.DeleteFile(strTempFile)
         End If
 
 
@@ -755,17 +755,17 @@ Err_psAllocateArray:
 
         intWork2 = GetTickCount()
 
-        lngRtnValues = WriteIniFile(strIeUpdatedTab, _
+        lngRtnValues = WriteIniFile(strTempFile, _
             "Management", "Update", Format(intWork2, "0"))
 
         ' Write counter
 
-        lngRtnValues = WriteIniFile(strIeUpdatedTab, _
+        lngRtnValues = WriteIniFile(strTempFile, _
             "Management", "Count", Format(ListView1.Items.Count, "0"))
 
         ' Delete then Write Replacement patterns
 
-        lngRtnValues = WriteIniFile(strIeUpdatedTab, _
+        lngRtnValues = WriteIniFile(strTempFile, _
             "Replace", Nothing, Nothing)
 
         For intWork1 = 0 To ListView1.Items.Count - 1
@@ -773,7 +773,7 @@ Err_psAllocateArray:
             ' Keys are 1-based. For example, row 0 is written as URL1, MATCH1, OLD1, NEW1 and
             ' SUFFIX1.
             strWork1 = Format(intWork1 + 1, "0")
-            lngRtnValues = WriteIniFile(strIeUpdatedTab, _
+            lngRtnValues = WriteIniFile(strTempFile, _
                 "Replace", "URL" & strWork1, _
                 ListView1.Items(intWork1).SubItems(0).Text)
 
@@ -792,28 +792,28 @@ Err_psAllocateArray:
                     strWork2 = "2"
 
             End Select
-            lngRtnValues = WriteIniFile(strIeUpdatedTab, _
+            lngRtnValues = WriteIniFile(strTempFile, _
                         "Replace", "MATCH" & strWork1, _
                         strWork2)
 
 
             ' Each text is written as "S" & text & "E". For example, " x " is stored as "S x E".
-            lngRtnValues = WriteIniFile(strIeUpdatedTab, _
+            lngRtnValues = WriteIniFile(strTempFile, _
                 "Replace", "OLD" & strWork1, "S" & _
                 ListView1.Items(intWork1).SubItems(2).Text & "E")
 
-            lngRtnValues = WriteIniFile(strIeUpdatedTab, _
+            lngRtnValues = WriteIniFile(strTempFile, _
                 "Replace", "NEW" & strWork1, "S" & _
                 ListView1.Items(intWork1).SubItems(3).Text & "E")
 
-            lngRtnValues = WriteIniFile(strIeUpdatedTab, _
+            lngRtnValues = WriteIniFile(strTempFile, _
                 "Replace", "SUFFIX" & strWork1, "S" & _
                 ListView1.Items(intWork1).SubItems(4).Text & "E")
         Next intWork1
 
-        If My.Computer.FileSystem.FileExists(strIeUpdatedTab) Then
+        If My.Computer.FileSystem.FileExists(strTempFile) Then
             ' Overwrite is on, so the whole config is replaced by the freshly written file.
-            Call My.Computer.FileSystem.MoveFile(strIeUpdatedTab, _
+            Call My.Computer.FileSystem.MoveFile(strTempFile, _
                     RTT_CNF_FILE, True)
         End If
 
