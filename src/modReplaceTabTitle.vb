@@ -46,12 +46,10 @@ Module modReplaceTabTitle
     ''' </summary>
     Function gfPullOutBothEnds(ByVal strText As String) As String
         Dim strPull As String = ""
-        Dim strTempo As String
 
         If strText.Length > 2 Then
             ''start:=1,length:strText.Length - 2
-            strTempo = strText.Substring(1, strText.Length - 2)
-            strPull = strTempo
+            strPull = strText.Substring(1, strText.Length - 2)
         End If
         Return strPull
 
@@ -64,7 +62,7 @@ Module modReplaceTabTitle
 
         ' ShellExecute()
         Dim intSuccess As Integer = modApiAndDll.ShellExecute(0, _
-          "open", "iexplore.exe", strUrl, 0, 1)
+          "open", "iexplore.exe", strUrl, 0, SW_SHOWNORMAL)
 
         Exit Sub
 
