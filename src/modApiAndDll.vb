@@ -65,7 +65,7 @@ Module modApiAndDll
     Public Declare Function SetActiveWindow Lib "user32" (ByVal hWnd As Integer) As Integer
     Public Declare Function ShowWindow Lib "user32" (ByVal hWnd As Integer, ByVal nCmdShow As Integer) As Integer
     Public Declare Function SetForegroundWindow Lib "user32" (ByVal hWnd As Integer) As Integer
-    Public Declare Function EnumWindows Lib "user32" (ByVal lpEnumFunc As EnumerateWindowsCallback, ByVal lPalam As Integer) As Integer
+    Public Declare Function EnumWindows Lib "user32" (ByVal lpEnumFunc As EnumerateWindowsCallback, ByVal lParam As Integer) As Integer
     ''' <summary>
     ''' The ANSI alias is used, so the buffer string must be pre-sized (Space(4096) at the callers).
     ''' cch caps the characters written.
